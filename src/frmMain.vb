@@ -199,12 +199,12 @@ Public Class frmMain
         End If
     End Sub
     Private Sub ShowPortSettings()
-        If frmConfig Is Nothing Then frmConfig = New frmConfig
-        frmConfig.ShowDialog()
+        If modMain.frmConfig Is Nothing Then modMain.frmConfig = New frmConfig
+        modMain.frmConfig.ShowDialog()
     End Sub
 
     Private Sub MnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
-        frmAbout.ShowDialog()
+        modMain.frmAbout.ShowDialog()
     End Sub
 
     Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
@@ -212,7 +212,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuRegistration_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRegistration.Click
-        frmLicense.ShowDialog()
+        modMain.frmLicense.ShowDialog()
     End Sub
 
 
@@ -267,18 +267,18 @@ Public Class frmMain
         mnuBinary.Checked = False
     End Sub
     Private Sub mnuConfigPort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If frmConfig Is Nothing Then frmConfig = New frmConfig
-        frmConfig.ShowDialog()
+        If modMain.frmConfig Is Nothing Then modMain.frmConfig = New frmConfig
+        modMain.frmConfig.ShowDialog()
         LoadCOMMSettings()
     End Sub
     Private Sub mnuReceiving_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuReceiving.Click
-        If frmReceiving Is Nothing Then frmReceiving = New frmReceiving
-        frmReceiving.ShowDialog()
+        If modMain.frmReceiving Is Nothing Then modMain.frmReceiving = New frmReceiving
+        modMain.frmReceiving.ShowDialog()
         LoadCOMMSettings()
     End Sub
     Private Sub mnuSending_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSending.Click
-        If frmSending Is Nothing Then frmSending = New frmSending
-        frmSending.ShowDialog()
+        If modMain.frmSending Is Nothing Then modMain.frmSending = New frmSending
+        modMain.frmSending.ShowDialog()
         LoadCOMMSettings()
     End Sub
 
@@ -620,8 +620,8 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuComPort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuComPort.Click
-        If frmConfig Is Nothing Then frmConfig = New frmConfig
-        frmConfig.ShowDialog()
+        If modMain.frmConfig Is Nothing Then modMain.frmConfig = New frmConfig
+        modMain.frmConfig.ShowDialog()
         LoadCOMMSettings()
     End Sub
 
@@ -687,10 +687,10 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuCommandHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCommandHistory.Click
-        If frmSendHistory Is Nothing Then frmSendHistory = New frmSendHistory()
-        frmSendHistory.ShowDialog()
+        If modMain.frmSendHistory Is Nothing Then modMain.frmSendHistory = New frmSendHistory()
+        modMain.frmSendHistory.ShowDialog()
         ' An empty cmd means no entry was picked, so the send box keeps its text.
-        If frmSendHistory.cmd <> "" Then txtSend.Text = frmSendHistory.cmd
+        If modMain.frmSendHistory.cmd <> "" Then txtSend.Text = modMain.frmSendHistory.cmd
     End Sub
 
     Private Sub mnuResetCounter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuResetCounter.Click
@@ -715,15 +715,15 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuLoadProfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLoadProfile.Click
-        If frmProfile Is Nothing Then frmProfile = New frmProfile()
-        frmProfile.ShowLoad()
-        frmProfile.ShowDialog()
+        If modMain.frmProfile Is Nothing Then modMain.frmProfile = New frmProfile()
+        modMain.frmProfile.ShowLoad()
+        modMain.frmProfile.ShowDialog()
     End Sub
 
     Private Sub mnuSaveProfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveProfile.Click
-        If frmProfile Is Nothing Then frmProfile = New frmProfile()
-        frmProfile.ShowSave()
-        frmProfile.ShowDialog()
+        If modMain.frmProfile Is Nothing Then modMain.frmProfile = New frmProfile()
+        modMain.frmProfile.ShowSave()
+        modMain.frmProfile.ShowDialog()
     End Sub
 
     Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing

@@ -244,10 +244,10 @@ Partial Public Class frmProfile
         If arrProfile Is Nothing Then
         Else
             For intPosition = 0 To arrProfile.GetUpperBound(0)
-                ' GetFiles returns full paths, so only the text after the last backslash is shown.
-                ' For example, "...\Profiles\Lab" is listed as "Lab", which is the same name
-                ' SaveChanges builds the path from.
-                lstProfile.Items.Add(Mid(arrProfile(intPosition).ToString, InStrRev(arrProfile(intPosition).ToString, "\") + 1))
+                ' GetFiles returns full paths, so only the file name is shown. For example,
+                ' "...\Profiles\Lab" is listed as "Lab", which is the same name SaveChanges builds
+                ' the path from.
+                lstProfile.Items.Add(Path.GetFileName(arrProfile(intPosition)))
             Next
         End If
 
@@ -274,7 +274,7 @@ Partial Public Class frmProfile
     End Function
     Private Function AppLocation() As String
         ' Profiles live beside the executing assembly, not in the working directory.
-        Return System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase.ToString())
+        Return System.IO.Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath)
     End Function
 
     Private Sub frmProfile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

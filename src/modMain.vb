@@ -555,7 +555,7 @@ Module modMain
 
     End Sub
     Public Function AppLocation() As String
-        AppLocation = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase.ToString)
+        AppLocation = System.IO.Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase).LocalPath)
     End Function
     Public Function PopupDemoMessage(Optional ByVal FirstTime As Boolean = False) As Boolean
         Dim DaysRemaining As Long
