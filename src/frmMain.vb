@@ -101,15 +101,15 @@ Public Class frmMain
     ''' written and is compared against LoggingCycle.
     ''' </summary>
     Private Sub LogReceivingData(ByVal Message As String)
+        Dim Prefix As String = ReceiveFilterAddTextPrefix
         If ReceiveRemoveBrackets Then
-            ' This strips the brackets from the shared module setting itself, so the change
-            ' persists after this call.
-            ReceiveFilterAddTextPrefix = Replace(ReceiveFilterAddTextPrefix, "[", "")
-            ReceiveFilterAddTextPrefix = Replace(ReceiveFilterAddTextPrefix, "]", "")
+            ' The brackets are stripped from a copy, for the logged line only.
+            Prefix = Replace(Prefix, "[", "")
+            Prefix = Replace(Prefix, "]", "")
         End If
         Dim strMsg As String = Message
-        If ReceiveFilterAddTextPrefix <> "" Then
-            strMsg = Message & ReceiveFilterAddTextPrefix
+        If Prefix <> "" Then
+            strMsg = Message & Prefix
         End If
         If LoggingTimestamp Then
             ' When timestamping is on, the line is rebuilt from Message alone, joined to the time
@@ -362,6 +362,7 @@ Public Class frmMain
 
         If FullMsg.Length = 0 Then Exit Function
         While Not myLoop
+            myFlag = False
             For i = 0 To FullMsg.Length - 1
                 If FullMsg.Chars(i) = "[" Then
                     If i + 3 <= FullMsg.Length - 1 Then
@@ -393,13 +394,11 @@ Public Class frmMain
                             End If
                         End If
                     End If
-                Else
-                    myFlag = False
-                End If
-                If Not myFlag Then
-                    myLoop = True
                 End If
             Next i
+            If Not myFlag Then
+                myLoop = True
+            End If
         End While
 
         CheckHex = FullMsg
@@ -422,7 +421,7 @@ Public Class frmMain
                 ' If Open returns False, nothing is sent and SendCount stays the same, but the
                 ' history entry below is still written.
                 If SerialPort.Open() Then
-                    SerialPort.Output = String2Byte(strData)
+                    SerialPort.Output = String2Byte(strData, SendCoding)
                     ' Waits until the output buffer drains. DoEvents keeps the UI responding while
                     ' it waits.
                     While SerialPort.OutBufferCount > 0
@@ -434,7 +433,7 @@ Public Class frmMain
                     End If
                 End If
             Else
-                SerialPort.Output = String2Byte(strData)
+                SerialPort.Output = String2Byte(strData, SendCoding)
                 While SerialPort.OutBufferCount > 0
                     Application.DoEvents()
                 End While
@@ -464,7 +463,7 @@ Public Class frmMain
 
             If Not SerialPort.IsOpen Then
                 If SerialPort.Open() Then
-                    SerialPort.Output = String2Byte(strData)
+                    SerialPort.Output = String2Byte(strData, SendCoding)
                     While SerialPort.OutBufferCount > 0
                         Application.DoEvents()
                     End While
@@ -474,7 +473,7 @@ Public Class frmMain
                     End If
                 End If
             Else
-                SerialPort.Output = String2Byte(strData)
+                SerialPort.Output = String2Byte(strData, SendCoding)
                 While SerialPort.OutBufferCount > 0
                     Application.DoEvents()
                 End While
@@ -519,7 +518,7 @@ Public Class frmMain
         isBusy = True
         Try
 
-            While SerialPort.InBufferCount > 1
+            While SerialPort.InBufferCount > 0
 
                 ' This counts reads, not bytes. It is the "#" figure shown by ShowDetails.
                 TotalInput += 1
@@ -564,8 +563,19 @@ Public Class frmMain
             isBusy = False
         End Try
     End Sub
+    ''' <summary>
+    ''' Each non-printable character becomes its bracketed hex code, so CR becomes "[0D]".
+    ''' </summary>
     Private Function ConvertNonPrintable(ByVal strMsg As String) As String
-
+        Dim sb As New System.Text.StringBuilder(strMsg.Length)
+        For Each c As Char In strMsg
+            If Char.IsControl(c) Then
+                sb.Append(EncodeHexString(c, False))
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString()
     End Function
     ''' <summary>
     ''' Removes characters 0 to 32, which includes the space at 32, and characters 128 to 255.
@@ -634,7 +644,6 @@ Public Class frmMain
             tmrReceive.Interval = LoggingInterval
             tmrReceive.Enabled = True
             isRecord = True
-            SetLoggingPath()
             ' AppendText adds to an existing log file instead of replacing it.
             iFileReceive = System.IO.File.AppendText(LoggingPath)
         Else

@@ -81,8 +81,8 @@ Public Class frmReceiving
                 txtSuffix.Text &= "[1B]"
         End Select
 
-        ' The stored suffix changes only here; the Clear button empties the box without touching
-        ' this variable.
+        ' The suffix in use changes here at once; the Clear button only empties the box, which
+        ' Save then stores.
         ReceiveFilterAddTextSuffix = txtSuffix.Text
     End Sub
 
@@ -92,7 +92,7 @@ Public Class frmReceiving
 
         saveDlg.Filter = "Text files (*.txt)|*.txt"
 
-        newFile = "Log-" & Format(Now, "yyyy-M-dd-HH-MM-ss")
+        newFile = "Log-" & Format(Now, "yyyy-M-dd-HH-mm-ss")
         saveDlg.FileName = newFile
 
         ' Cancel leaves LoggingPath and the box unchanged.
@@ -141,6 +141,7 @@ Public Class frmReceiving
         ReceiveFilterNonPrintable = chkFilterNonPrintable.Checked
         ReceiveRemoveBrackets = chkReceiveRemoveBrackets.Checked
         ReceiveFilterAddTextPrefix = txtPrefix.Text
+        ReceiveFilterAddTextSuffix = txtSuffix.Text
         ReceiveConvertNonPrintable = chkConvert.Checked
 
         LoggingPath = txtFileName.Text
@@ -157,6 +158,7 @@ Public Class frmReceiving
 
         SaveSettings("ReceiveRemoveBrackets", ReceiveRemoveBrackets.ToString)
         SaveSettings("ReceiveFilterAddTextPrefix", ReceiveFilterAddTextPrefix)
+        SaveSettings("ReceiveFilterAddTextSuffix", ReceiveFilterAddTextSuffix)
         SaveSettings("ReceiveConvertNonPrintable", ReceiveConvertNonPrintable.ToString)
 
         ' The form closes only after every value has been written.

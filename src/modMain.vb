@@ -274,7 +274,7 @@ Module modMain
             If myKey Is Nothing Then
                 myKey = Registry.LocalMachine.CreateSubKey(REGPATH)
                 If Not myKey Is Nothing Then
-                    If myPPCSerialPort.GetUpperBound(0) > 0 Then myKey.SetValue("Port", myPPCSerialPort(0).Port)
+                    If myPPCSerialPort.GetUpperBound(0) >= 0 Then myKey.SetValue("Port", myPPCSerialPort(0).Port)
                     myKey.SetValue("BaudRate", "4800")
                     myKey.SetValue("DataBits", "8")
                     myKey.SetValue("Parity", "0")
@@ -324,6 +324,8 @@ Module modMain
                     ReceiveFilterAddTextPrefix = CType(myKey.GetValue("ReceiveFilterAddTextPrefix"), String)
                     ReceiveFilterAddTextSuffix = CType(myKey.GetValue("ReceiveFilterAddTextSuffix"), String)
                     ReceiveRemoveBrackets = CType(myKey.GetValue("ReceiveRemoveBrackets"), Boolean)
+                    ReceiveFilterNonPrintable = CType(myKey.GetValue("ReceiveFilterNonPrintable"), Boolean)
+                    ReceiveConvertNonPrintable = CType(myKey.GetValue("ReceiveConvertNonPrintable"), Boolean)
                     LoggingRawData = CType(myKey.GetValue("LoggingRawData"), Boolean)
                     LoggingTimestamp = CType(myKey.GetValue("LoggingTimeStamp"), Boolean)
                     SendCoding = CType(myKey.GetValue("SendCoding"), Integer)
@@ -356,6 +358,8 @@ Module modMain
                 ReceiveFilterAddTextPrefix = CType(myKey.GetValue("ReceiveFilterAddTextPrefix"), String)
                 ReceiveFilterAddTextSuffix = CType(myKey.GetValue("ReceiveFilterAddTextSuffix"), String)
                 ReceiveRemoveBrackets = CType(myKey.GetValue("ReceiveRemoveBrackets"), Boolean)
+                ReceiveFilterNonPrintable = CType(myKey.GetValue("ReceiveFilterNonPrintable"), Boolean)
+                ReceiveConvertNonPrintable = CType(myKey.GetValue("ReceiveConvertNonPrintable"), Boolean)
                 LoggingRawData = CType(myKey.GetValue("LoggingRawData"), Boolean)
                 LoggingTimestamp = CType(myKey.GetValue("LoggingTimeStamp"), Boolean)
                 SendCoding = CType(myKey.GetValue("SendCoding"), Integer)
