@@ -1,7 +1,6 @@
 ' Stand-in for OpenNETCF.IO.Serial: only the members PocketTerminal calls. Mono's SerialPort cannot
 ' open a pseudo-terminal, so Port opens the port name as a device file and reads it on its own
 ' thread. Line settings have no meaning for a pseudo-terminal: they are kept and nothing is sent.
-Imports System.Collections.Generic
 Imports System.IO
 Imports System.Runtime.InteropServices
 Imports System.Threading
