@@ -8,10 +8,10 @@ Public Module Ui
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
 
     ''' <summary>
-    ''' Calls show, answering each message box it raises with answer and handing each other dialog
+    ''' Calls show, answering Yes to each message box it raises and handing each other dialog
     ''' it shows to use, which must close it. Returns the texts of the message boxes.
     ''' </summary>
-    Public Function Run(ByVal show As Action, Optional ByVal use As Action(Of Form) = Nothing, Optional ByVal answer As DialogResult = DialogResult.Yes) As List(Of String)
+    Public Function Run(ByVal show As Action, Optional ByVal use As Action(Of Form) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Dim seen As New List(Of Form)
         Dim boxes As New List(Of Form)
@@ -28,7 +28,7 @@ Public Module Ui
                     seen.Add(form)
                     boxes.Add(form)
                     texts.Add(form.GetType().GetField("msgbox_text", Hidden).GetValue(form))
-                    form.DialogResult = answer
+                    form.DialogResult = DialogResult.Yes
                 Next
             End Sub
         AddHandler driving.Tick,
