@@ -4,7 +4,12 @@ Public Class StartTests
 
     <Fact>
     Public Sub FirstStartSavesDefaultsAndNextStartReadsThemBack()
-        Assert.Empty(Run(AddressOf FirstStart))
+        Registry.LocalMachine.DeleteSubKeyTree(REGPATH, False)
+        ' The main window is closed, and the quit question answered, as soon as it is shown.
+        AddHandler modMain.frmMain.Shown, Sub() modMain.frmMain.Close()
+        Dim texts As List(Of String) = Run(AddressOf modMain.main)
+        Dim notice As String = DemoMessage & vbNewLine & vbNewLine & "Expired in 5 day(s)."
+        Assert.Equal({notice, "Quit BytesCommander?", notice}, texts)
 
         Assert.True(IsDemo)
         Assert.False(IsDemoExpired)
