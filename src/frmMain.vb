@@ -697,6 +697,7 @@ Public Class frmMain
 
     Private Sub mnuCommandHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCommandHistory.Click
         If modMain.frmSendHistory Is Nothing Then modMain.frmSendHistory = New frmSendHistory()
+        modMain.frmSendHistory.cmd = Nothing
         modMain.frmSendHistory.ShowDialog()
         ' An empty cmd means no entry was picked, so the send box keeps its text.
         If modMain.frmSendHistory.cmd <> "" Then txtSend.Text = modMain.frmSendHistory.cmd

@@ -182,6 +182,11 @@ Public Class TerminalTests
                 form.mnuSelect.PerformClick()
             End Sub)
         Assert.Equal("ATI", Main.txtSend.Text)
+
+        ' An opening that ends without Select leaves the send box as it was.
+        Main.txtSend.Text = "HELLO"
+        Run(AddressOf Main.mnuCommandHistory.PerformClick, Sub(form As frmSendHistory) form.mnuCancel.PerformClick())
+        Assert.Equal("HELLO", Main.txtSend.Text)
     End Sub
 
     <Fact>
