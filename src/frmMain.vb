@@ -728,6 +728,7 @@ Public Class frmMain
         If modMain.frmProfile Is Nothing Then modMain.frmProfile = New frmProfile()
         modMain.frmProfile.ShowLoad()
         modMain.frmProfile.ShowDialog()
+        LoadCOMMSettings()
     End Sub
 
     Private Sub mnuSaveProfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveProfile.Click

@@ -266,6 +266,8 @@ Public Class TerminalTests
         Assert.Equal("2", Parity)
         Assert.Equal("[0D]", SendFilterAddTextSuffix)
         Assert.Equal(2000, SendInterval)
+        Assert.Equal(modMain.Port & "/9600,8-E-1", Main.lblComDetails.Text)
+        Assert.StartsWith("AutoSend : Int.=2000,", Main.chkAutoSend.Text)
 
         Run(AddressOf Main.mnuLoadProfile.PerformClick,
             Sub(form As frmProfile)
