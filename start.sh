@@ -4,5 +4,6 @@ set -eu
 cd "$(dirname "$0")"
 dotnet build src
 export MONO_REGISTRY_PATH="${MONO_REGISTRY_PATH:-$HOME/.mono/registry}" MONO_IOMAP=all
-stubs/device.sh
+export POCKETTERMINAL_PORTS=/tmp/PocketTerminal
+stubs/device.sh "$POCKETTERMINAL_PORTS"
 exec mono src/bin/Debug/net48/PocketTerminal.exe

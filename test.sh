@@ -7,6 +7,6 @@ runner=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools
 work=$(mktemp -d)
 trap 'kill $(cat "$work"/ports/*.pid) 2>/dev/null; rm -rf "$work"' EXIT
 mkdir "$work/registry" "$work/home"
-export MONO_REGISTRY_PATH="$work/registry" HOME="$work/home" MONO_IOMAP=all
-stubs/device.sh "$work/ports"
+export MONO_REGISTRY_PATH="$work/registry" HOME="$work/home" MONO_IOMAP=all POCKETTERMINAL_PORTS="$work/ports"
+stubs/device.sh "$POCKETTERMINAL_PORTS"
 timeout 600 xvfb-run -a mono "$runner" tests/PocketTerminal.Tests/bin/Debug/net48/PocketTerminal.Tests.dll -noshadow -parallel none

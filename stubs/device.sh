@@ -4,6 +4,7 @@
 # - Starts a socat pseudo-terminal pair per port, unless one runs already: the program's ends are
 #   <folder>/COM1 (a serial cable) and <folder>/COM2 (Bluetooth), the device ends, where a user or
 #   a test types to the program and reads what it sends, <folder>/COM1-device and <folder>/COM2-device.
+#   The program finds the folder in $POCKETTERMINAL_PORTS, so set it to the folder given here.
 # - Puts the ports' driver keys and the owner's name into Mono's registry folders (LocalMachine under
 #   $MONO_REGISTRY_PATH, CurrentUser under $HOME/.mono/registry) where they are not yet, leaving
 #   the program's saved settings alone.
@@ -36,8 +37,8 @@ key() {
     } > "$folder/values.xml"
 }
 machine=$MONO_REGISTRY_PATH/LocalMachine
-key "$machine/drivers/active/01" "Name string $dir/COM1:" 'Key string Drivers\BuiltIn\Serial'
-key "$machine/drivers/active/02" "Name string $dir/COM2:" 'Key string Drivers\BuiltIn\BtSerial'
+key "$machine/drivers/active/01" "Name string COM1:" 'Key string Drivers\BuiltIn\Serial'
+key "$machine/drivers/active/02" "Name string COM2:" 'Key string Drivers\BuiltIn\BtSerial'
 key "$machine/drivers/builtin/serial" "Prefix string COM" "FriendlyName string Serial Cable on COM1:" "Order int 0"
 key "$machine/drivers/builtin/btserial" "Prefix string COM" "FriendlyName string Bluetooth Serial Port" "Order int 1"
 owner=$({ printf 'Pocket PC Owner' | iconv -f UTF-8 -t UTF-16LE; head -c 72 /dev/zero; } | head -c 72 | base64 -w0)

@@ -1,6 +1,8 @@
 ' Stand-in for OpenNETCF.IO.Serial: only the members PocketTerminal calls. Mono's SerialPort cannot
-' open a pseudo-terminal, so Port opens the port name as a device file and reads it on its own
-' thread. Line settings have no meaning for a pseudo-terminal: they are kept and nothing is sent.
+' open a pseudo-terminal, so Port opens the device file of that name (COM1 opens <folder>/COM1, which
+' stubs/device.sh makes; the folder is $POCKETTERMINAL_PORTS, by default /tmp/PocketTerminal) and
+' reads it on its own thread. Line settings have no meaning for a pseudo-terminal: they are kept and
+' nothing is sent.
 Imports System.IO
 Imports System.Runtime.InteropServices
 Imports System.Threading
@@ -51,7 +53,8 @@ Namespace OpenNETCF.IO.Serial
         ''' </summary>
         Public Function Open() As Boolean
             If IsOpen Then Return True
-            Stream = New FileStream(PortName, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+            Dim folder As String = If(Environment.GetEnvironmentVariable("POCKETTERMINAL_PORTS"), "/tmp/PocketTerminal")
+            Stream = New FileStream(Path.Combine(folder, PortName), FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
             Dim reader As New Thread(AddressOf ReadLoop)
             reader.IsBackground = True
             reader.Start(Stream)

@@ -200,12 +200,12 @@ Public Class TerminalTests
                 form.MenuItem2.PerformClick()
             End Sub)
         Assert.Equal(myPPCSerialPort(1).Port, modMain.Port)
-        Assert.Equal(myPPCSerialPort(1).Port & "/9600,8-E-1", Main.lblComDetails.Text)
+        Assert.Equal("COM2/9600,8-E-1", Main.lblComDetails.Text)
     End Sub
 
     <Fact>
     Public Sub APortThatCannotBeOpenedIsReported()
-        modMain.Port = Device.GetType().Assembly.Location & "-no-such-port"
+        modMain.Port = "COM9"
         Assert.Equal({"Error opening port"}, Run(Sub() Raise(Main.picOpenPort, "Click")))
         Assert.True(Main.picOpenPort.Visible)
         Assert.False(Main.btnSend.Enabled)
@@ -266,7 +266,7 @@ Public Class TerminalTests
         Assert.Equal("2", Parity)
         Assert.Equal("[0D]", SendFilterAddTextSuffix)
         Assert.Equal(2000, SendInterval)
-        Assert.Equal(modMain.Port & "/9600,8-E-1", Main.lblComDetails.Text)
+        Assert.Equal("COM1/9600,8-E-1", Main.lblComDetails.Text)
         Assert.StartsWith("AutoSend : Int.=2000,", Main.chkAutoSend.Text)
 
         Run(AddressOf Main.mnuLoadProfile.PerformClick,
