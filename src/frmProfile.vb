@@ -274,7 +274,7 @@ Partial Public Class frmProfile
     End Function
     Private Function AppLocation() As String
         ' Profiles live beside the executing assembly, not in the working directory.
-        Return System.IO.Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath)
+        Return modMain.AppLocation()
     End Function
 
     Private Sub frmProfile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
