@@ -244,6 +244,7 @@ Public Class TerminalTests
         Parity = "2"
         SendFilterAddTextSuffix = "[0D]"
         SendInterval = 2000
+        LoggingInterval = 3000
         Run(AddressOf Main.mnuSaveProfile.PerformClick,
             Sub(form As frmProfile)
                 form.txtProfileName.Text = "Lab"
@@ -255,6 +256,7 @@ Public Class TerminalTests
         Parity = "0"
         SendFilterAddTextSuffix = ""
         SendInterval = 1000
+        LoggingInterval = 1000
 
         Run(AddressOf Main.mnuLoadProfile.PerformClick,
             Sub(form As frmProfile)
@@ -267,6 +269,7 @@ Public Class TerminalTests
         Assert.Equal("[0D]", SendFilterAddTextSuffix)
         Assert.Equal(2000, SendInterval)
         Assert.Equal("COM1/9600,8-E-1", Main.lblComDetails.Text)
+        Assert.StartsWith("Log Data : Int.=3000,", Main.chkLog.Text)
         Assert.StartsWith("AutoSend : Int.=2000,", Main.chkAutoSend.Text)
 
         Run(AddressOf Main.mnuLoadProfile.PerformClick,
