@@ -40,7 +40,7 @@ Public Class frmMain
         Dim tmpHandshake As Handshake = ComHandshake
 
         Try
-            SerialPort.Open()
+            If Not SerialPort.Open() Then Throw New System.IO.IOException("Port busy")
             Timer1.Enabled = True
             ' Elapsed time and the read count restart each time the port is opened.
             TotalInput = 0
@@ -109,7 +109,7 @@ Public Class frmMain
         End If
         Dim strMsg As String = Message
         If Prefix <> "" Then
-            strMsg = Message & Prefix
+            strMsg = Prefix & Message
         End If
         If LoggingTimestamp Then
             ' When timestamping is on, the line is rebuilt from Message alone, joined to the time
@@ -747,6 +747,7 @@ Public Class frmMain
                 iFileReceive.Flush()
                 iFileReceive.Close()
             End If
+            If SerialPort IsNot Nothing AndAlso SerialPort.IsOpen Then StopReading()
             PopupDemoMessage(True)
         Else
             e.Cancel = True
@@ -786,7 +787,7 @@ Public Class frmMain
         With txtDataIn
             Dim prevFont As Font
             prevFont = .Font
-            FSize -= 1
+            If FSize > 1 Then FSize -= 1
             .Font = New Font(prevFont.Name, FSize, FontStyle.Regular)
         End With
     End Sub

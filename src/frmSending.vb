@@ -27,7 +27,7 @@ Partial Public Class frmSending
     Private Sub LoadSettings()
         nudSendInterval.Text = SendInterval
         nudSendCycle.Text = SendCycle
-        cboSendingCoding.Text = SendCoding
+        cboSendingCoding.Text = cboSendingCoding.SelectedItem
         txtSuffix.Text = SendFilterAddTextSuffix
         txtPrefix.Text = SendFilterAddTextPrefix
         chkSendRemoveBrackets.Checked = SendRemoveBrackets

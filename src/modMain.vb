@@ -421,6 +421,7 @@ Module modMain
         Dim NewReg As New Registry
         Dim NewRootKey As OpenNETCF.Win32.RegistryKey
 
+        ReDim myPPCSerialPort(-1)
         NewRootKey = Registry.LocalMachine.OpenSubKey("Drivers\Active")
         Keys = NewRootKey.GetSubKeyNames()
         NewRootKey.Close()
@@ -443,7 +444,7 @@ Module modMain
                 NewRootKey.Dispose()
             End If
             If comPrefix = "" Then
-                NewRootKey = Registry.LocalMachine.OpenSubKey(MyPortKeyName & "unimodem", False)
+                NewRootKey = Registry.LocalMachine.OpenSubKey(MyPortKeyName & "\unimodem", False)
                 If Not NewRootKey Is Nothing Then
                     comPrefix = CType(NewRootKey.GetValue("Prefix"), String)
                     comName = CType(NewRootKey.GetValue("FriendlyName"), String)
@@ -598,7 +599,7 @@ Module modMain
                     TrimALL = Replace(TrimALL, Chr(Counter), "")
                 Loop
             Next
-            TrimALL = Mid(TrimALL, 1, Len(TrimALL) - 1)
+            If Len(TrimALL) > 0 Then TrimALL = Mid(TrimALL, 1, Len(TrimALL) - 1)
             'Start Convert Control Char
             For Counter = 127 To 255
                 Do While InStr(TrimALL, Chr(Counter))

@@ -42,6 +42,22 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub FirstStartWithNoSerialPortStarts()
+        Dim drivers As RegistryKey = Registry.LocalMachine.OpenSubKey("Drivers\BuiltIn")
+        Try
+            For Each driver As String In {"Serial", "BtSerial"}
+                drivers.OpenSubKey(driver, True).SetValue("Prefix", "DSK")
+            Next
+            Assert.Empty(Run(AddressOf FirstStart))
+            Assert.Empty(myPPCSerialPort)
+        Finally
+            For Each driver As String In {"Serial", "BtSerial"}
+                drivers.OpenSubKey(driver, True).SetValue("Prefix", "COM")
+            Next
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EvaluationCopyExpiresAfterItsDays()
         Try
             Registry.CurrentUser.CreateSubKey(DEMO_REG_PATH).SetValue("Inst", "20000101")

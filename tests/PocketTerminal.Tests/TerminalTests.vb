@@ -77,6 +77,14 @@ Public Class TerminalTests
             End Sub)
         Send("AT")
         Assert.Equal(Encoding.Unicode.GetBytes("AT" & vbCrLf), Sent(8))
+
+        ' After a restart the screen shows the saved coding by its name.
+        modMain.frmSending = Nothing
+        Run(AddressOf Main.mnuSending.PerformClick,
+            Sub(form As frmSending)
+                Assert.Equal("Unicode", form.cboSendingCoding.Text)
+                form.mnuBack.PerformClick()
+            End Sub)
     End Sub
 
     <Fact>
@@ -154,7 +162,7 @@ Public Class TerminalTests
             If timestamp Then
                 Assert.Matches("^\d.*\t>hi$", line)
             Else
-                Assert.Equal(">hi3E", line)
+                Assert.Equal("3E>hi", line)
             End If
             Assert.Equal(">hi", Shown("hi"))
         Next
@@ -209,6 +217,17 @@ Public Class TerminalTests
         Assert.Equal({"Error opening port"}, Run(Sub() Raise(Main.picOpenPort, "Click")))
         Assert.True(Main.picOpenPort.Visible)
         Assert.False(Main.btnSend.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub FontButtonsResizeTheIncomingDataDownToOnePoint()
+        Dim size As Single = Main.txtDataIn.Font.Size
+        Main.btnFontIncrease.PerformClick()
+        Assert.Equal(CInt(size) + 1, Main.txtDataIn.Font.Size)
+        For i As Integer = 0 To size + 1
+            Main.btnFontDecrease.PerformClick()
+        Next
+        Assert.Equal(1, Main.txtDataIn.Font.Size)
     End Sub
 
     <Fact>
