@@ -79,6 +79,7 @@ Public Class TerminalTests
         Assert.Equal(Encoding.Unicode.GetBytes("AT" & vbCrLf), Sent(8))
 
         ' After a restart the screen shows the saved coding by its name.
+        modMain.frmSending.Dispose()
         modMain.frmSending = Nothing
         Run(AddressOf Main.mnuSending.PerformClick,
             Sub(form As frmSending)
