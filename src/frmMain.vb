@@ -839,19 +839,19 @@ Public Class frmMain
         VideoOn()
     End Sub
 
-    Private Sub Panel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelCounter.Click
+    Private Sub PanelCounter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelCounter.Click
         VideoOn()
     End Sub
 
-    Private Sub Panel6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelMain.Click
+    Private Sub PanelMain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelMain.Click
         VideoOn()
     End Sub
 
-    Private Sub Panel2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelCounter2.Click
+    Private Sub PanelCounter2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelCounter2.Click
         VideoOn()
     End Sub
 
-    Private Sub Panel5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelMain2.Click
+    Private Sub PanelMain2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PanelMain2.Click
         VideoOn()
     End Sub
 
