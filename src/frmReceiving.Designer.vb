@@ -28,7 +28,7 @@ Partial Class frmReceiving
     Friend WithEvents chkTimeStamp As System.Windows.Forms.CheckBox
     Friend WithEvents chkRawData As System.Windows.Forms.CheckBox
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents txtClear As System.Windows.Forms.Button
+    Friend WithEvents btnClearSuffix As System.Windows.Forms.Button
     Friend WithEvents btnAdd As System.Windows.Forms.Button
     Friend WithEvents saveDlg As System.Windows.Forms.SaveFileDialog
     Friend WithEvents btnBrowse As System.Windows.Forms.Button
@@ -47,7 +47,7 @@ Partial Class frmReceiving
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents btnAddPrefix As System.Windows.Forms.Button
-    Friend WithEvents txtClearPrefix As System.Windows.Forms.Button
+    Friend WithEvents btnClearPrefix As System.Windows.Forms.Button
     Friend WithEvents cboFilterPrefix As System.Windows.Forms.ComboBox
     Friend WithEvents txtPrefix As System.Windows.Forms.TextBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
@@ -62,7 +62,7 @@ Partial Class frmReceiving
         Me.chkReceiveRemoveBrackets = New System.Windows.Forms.CheckBox
         Me.txtSuffix = New System.Windows.Forms.TextBox
         Me.btnAddPrefix = New System.Windows.Forms.Button
-        Me.txtClearPrefix = New System.Windows.Forms.Button
+        Me.btnClearPrefix = New System.Windows.Forms.Button
         Me.cboFilterPrefix = New System.Windows.Forms.ComboBox
         Me.txtPrefix = New System.Windows.Forms.TextBox
         Me.Label8 = New System.Windows.Forms.Label
@@ -70,7 +70,7 @@ Partial Class frmReceiving
         Me.Label2 = New System.Windows.Forms.Label
         Me.PictureBox2 = New System.Windows.Forms.PictureBox
         Me.btnAdd = New System.Windows.Forms.Button
-        Me.txtClear = New System.Windows.Forms.Button
+        Me.btnClearSuffix = New System.Windows.Forms.Button
         Me.cboFilter = New System.Windows.Forms.ComboBox
         Me.chkFilterNonPrintable = New System.Windows.Forms.CheckBox
         Me.chkConvert = New System.Windows.Forms.CheckBox
@@ -104,7 +104,7 @@ Partial Class frmReceiving
         Me.TabPage1.Controls.Add(Me.chkReceiveRemoveBrackets)
         Me.TabPage1.Controls.Add(Me.txtSuffix)
         Me.TabPage1.Controls.Add(Me.btnAddPrefix)
-        Me.TabPage1.Controls.Add(Me.txtClearPrefix)
+        Me.TabPage1.Controls.Add(Me.btnClearPrefix)
         Me.TabPage1.Controls.Add(Me.cboFilterPrefix)
         Me.TabPage1.Controls.Add(Me.txtPrefix)
         Me.TabPage1.Controls.Add(Me.Label8)
@@ -112,7 +112,7 @@ Partial Class frmReceiving
         Me.TabPage1.Controls.Add(Me.Label2)
         Me.TabPage1.Controls.Add(Me.PictureBox2)
         Me.TabPage1.Controls.Add(Me.btnAdd)
-        Me.TabPage1.Controls.Add(Me.txtClear)
+        Me.TabPage1.Controls.Add(Me.btnClearSuffix)
         Me.TabPage1.Controls.Add(Me.cboFilter)
         Me.TabPage1.Controls.Add(Me.chkFilterNonPrintable)
         Me.TabPage1.Controls.Add(Me.chkConvert)
@@ -134,9 +134,9 @@ Partial Class frmReceiving
         Me.btnAddPrefix.Location = New System.Drawing.Point(136, 67)
         Me.btnAddPrefix.Size = New System.Drawing.Size(42, 20)
         Me.btnAddPrefix.Text = "Add"
-        Me.txtClearPrefix.Location = New System.Drawing.Point(182, 67)
-        Me.txtClearPrefix.Size = New System.Drawing.Size(44, 20)
-        Me.txtClearPrefix.Text = "Clear"
+        Me.btnClearPrefix.Location = New System.Drawing.Point(182, 67)
+        Me.btnClearPrefix.Size = New System.Drawing.Size(44, 20)
+        Me.btnClearPrefix.Text = "Clear"
         Me.cboFilterPrefix.Location = New System.Drawing.Point(48, 67)
         Me.cboFilterPrefix.Size = New System.Drawing.Size(84, 22)
         Me.txtPrefix.Location = New System.Drawing.Point(48, 42)
@@ -158,9 +158,9 @@ Partial Class frmReceiving
         Me.btnAdd.Location = New System.Drawing.Point(136, 120)
         Me.btnAdd.Size = New System.Drawing.Size(42, 20)
         Me.btnAdd.Text = "Add"
-        Me.txtClear.Location = New System.Drawing.Point(182, 120)
-        Me.txtClear.Size = New System.Drawing.Size(45, 20)
-        Me.txtClear.Text = "Clear"
+        Me.btnClearSuffix.Location = New System.Drawing.Point(182, 120)
+        Me.btnClearSuffix.Size = New System.Drawing.Size(45, 20)
+        Me.btnClearSuffix.Text = "Clear"
         Me.cboFilter.Location = New System.Drawing.Point(48, 119)
         Me.cboFilter.Size = New System.Drawing.Size(84, 22)
         Me.chkFilterNonPrintable.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular)

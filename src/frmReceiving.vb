@@ -60,7 +60,7 @@ Public Class frmReceiving
 
     End Sub
 
-    Private Sub txtClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtClear.Click
+    Private Sub btnClearSuffix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearSuffix.Click
         txtSuffix.Text = ""
     End Sub
 
@@ -200,7 +200,7 @@ Public Class frmReceiving
 
     End Sub
 
-    Private Sub txtClearPrefix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtClearPrefix.Click
+    Private Sub btnClearPrefix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearPrefix.Click
         txtPrefix.Text = ""
 
     End Sub

@@ -16,12 +16,12 @@ Partial Class frmSending
     Friend WithEvents nudSendInterval As System.Windows.Forms.NumericUpDown
     Friend WithEvents chkSendRemoveBrackets As System.Windows.Forms.CheckBox
     Friend WithEvents btnAddSuffix As System.Windows.Forms.Button
-    Friend WithEvents txtClearSuffix As System.Windows.Forms.Button
+    Friend WithEvents btnClearSuffix As System.Windows.Forms.Button
     Friend WithEvents cboFilterSuffix As System.Windows.Forms.ComboBox
     Friend WithEvents txtSuffix As System.Windows.Forms.TextBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents btnAddPrefix As System.Windows.Forms.Button
-    Friend WithEvents txtClearPrefix As System.Windows.Forms.Button
+    Friend WithEvents btnClearPrefix As System.Windows.Forms.Button
     Friend WithEvents cboFilterPrefix As System.Windows.Forms.ComboBox
     Friend WithEvents txtPrefix As System.Windows.Forms.TextBox
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
@@ -50,13 +50,13 @@ Partial Class frmSending
         Me.cboSendingCoding = New System.Windows.Forms.ComboBox
         Me.PictureBox1 = New System.Windows.Forms.PictureBox
         Me.btnAddPrefix = New System.Windows.Forms.Button
-        Me.txtClearPrefix = New System.Windows.Forms.Button
+        Me.btnClearPrefix = New System.Windows.Forms.Button
         Me.cboFilterPrefix = New System.Windows.Forms.ComboBox
         Me.txtPrefix = New System.Windows.Forms.TextBox
         Me.Label6 = New System.Windows.Forms.Label
         Me.chkSendRemoveBrackets = New System.Windows.Forms.CheckBox
         Me.btnAddSuffix = New System.Windows.Forms.Button
-        Me.txtClearSuffix = New System.Windows.Forms.Button
+        Me.btnClearSuffix = New System.Windows.Forms.Button
         Me.cboFilterSuffix = New System.Windows.Forms.ComboBox
         Me.txtSuffix = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label
@@ -80,13 +80,13 @@ Partial Class frmSending
         Me.TabPage1.Controls.Add(Me.cboSendingCoding)
         Me.TabPage1.Controls.Add(Me.PictureBox1)
         Me.TabPage1.Controls.Add(Me.btnAddPrefix)
-        Me.TabPage1.Controls.Add(Me.txtClearPrefix)
+        Me.TabPage1.Controls.Add(Me.btnClearPrefix)
         Me.TabPage1.Controls.Add(Me.cboFilterPrefix)
         Me.TabPage1.Controls.Add(Me.txtPrefix)
         Me.TabPage1.Controls.Add(Me.Label6)
         Me.TabPage1.Controls.Add(Me.chkSendRemoveBrackets)
         Me.TabPage1.Controls.Add(Me.btnAddSuffix)
-        Me.TabPage1.Controls.Add(Me.txtClearSuffix)
+        Me.TabPage1.Controls.Add(Me.btnClearSuffix)
         Me.TabPage1.Controls.Add(Me.cboFilterSuffix)
         Me.TabPage1.Controls.Add(Me.txtSuffix)
         Me.TabPage1.Controls.Add(Me.Label1)
@@ -105,9 +105,9 @@ Partial Class frmSending
         Me.btnAddPrefix.Location = New System.Drawing.Point(128, 70)
         Me.btnAddPrefix.Size = New System.Drawing.Size(44, 20)
         Me.btnAddPrefix.Text = "Add"
-        Me.txtClearPrefix.Location = New System.Drawing.Point(176, 70)
-        Me.txtClearPrefix.Size = New System.Drawing.Size(48, 20)
-        Me.txtClearPrefix.Text = "Clear"
+        Me.btnClearPrefix.Location = New System.Drawing.Point(176, 70)
+        Me.btnClearPrefix.Size = New System.Drawing.Size(48, 20)
+        Me.btnClearPrefix.Text = "Clear"
         Me.cboFilterPrefix.Location = New System.Drawing.Point(49, 70)
         Me.cboFilterPrefix.Size = New System.Drawing.Size(77, 22)
         Me.txtPrefix.Location = New System.Drawing.Point(50, 42)
@@ -123,9 +123,9 @@ Partial Class frmSending
         Me.btnAddSuffix.Location = New System.Drawing.Point(129, 126)
         Me.btnAddSuffix.Size = New System.Drawing.Size(43, 20)
         Me.btnAddSuffix.Text = "Add"
-        Me.txtClearSuffix.Location = New System.Drawing.Point(178, 126)
-        Me.txtClearSuffix.Size = New System.Drawing.Size(48, 20)
-        Me.txtClearSuffix.Text = "Clear"
+        Me.btnClearSuffix.Location = New System.Drawing.Point(178, 126)
+        Me.btnClearSuffix.Size = New System.Drawing.Size(48, 20)
+        Me.btnClearSuffix.Text = "Clear"
         Me.cboFilterSuffix.Location = New System.Drawing.Point(50, 126)
         Me.cboFilterSuffix.Size = New System.Drawing.Size(76, 22)
         Me.txtSuffix.Location = New System.Drawing.Point(50, 100)

@@ -69,7 +69,7 @@ Partial Public Class frmSending
     End Sub
 
 
-    Private Sub txtClearSuffix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtClearSuffix.Click
+    Private Sub btnClearSuffix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearSuffix.Click
         If MsgBox("Clear suffix?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
             txtSuffix.Text = "" 'Clear suffix
         End If
@@ -147,7 +147,7 @@ Partial Public Class frmSending
         SaveChanges()
     End Sub
 
-    Private Sub txtClearPrefix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtClearPrefix.Click
+    Private Sub btnClearPrefix_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearPrefix.Click
         If MsgBox("Clear prefix?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
             txtPrefix.Text = "" 'Clear prefix
         End If

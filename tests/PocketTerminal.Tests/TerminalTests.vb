@@ -131,7 +131,7 @@ Public Class TerminalTests
 
         Run(AddressOf Main.mnuReceiving.PerformClick,
             Sub(form As frmReceiving)
-                form.txtClear.PerformClick()
+                form.btnClearSuffix.PerformClick()
                 form.mnuSave.PerformClick()
             End Sub)
         Assert.Empty(Run(AddressOf Start))
