@@ -759,11 +759,11 @@ Public Class frmMain
     End Sub
 
     Private Sub txtSend_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSend.GotFocus
-        SipShowIM(1)
+        SipShowIM(SIPF_ON)
     End Sub
 
     Private Sub txtSend_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSend.LostFocus
-        SipShowIM(0)
+        SipShowIM(SIPF_OFF)
     End Sub
 
     Private Sub btnFontIncrease_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFontIncrease.Click

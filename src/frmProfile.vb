@@ -357,16 +357,16 @@ Partial Public Class frmProfile
     End Sub
 
     Private Sub txtProfileName_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtProfileName.GotFocus
-        ' SipShowIM(1) is used only while btnSaveLoad is visible; losing focus always passes 0.
+        ' SIPF_ON is used only while btnSaveLoad is visible; losing focus always passes SIPF_OFF.
         If btnSaveLoad.Visible = True Then
-            SipShowIM(1)
+            SipShowIM(SIPF_ON)
         Else
-            SipShowIM(0)
+            SipShowIM(SIPF_OFF)
         End If
     End Sub
 
     Private Sub txtProfileName_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtProfileName.LostFocus
-        SipShowIM(0)
+        SipShowIM(SIPF_OFF)
     End Sub
 
 End Class
