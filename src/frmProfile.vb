@@ -31,7 +31,7 @@ Partial Public Class frmProfile
         End If
         Dim strFileName As String
         ' The profile file has no extension; the name typed by the user is the file name.
-        strFileName = AppLocation() & "\Profiles\" & txtProfileName.Text
+        strFileName = AppLocation() & ProfilePath & txtProfileName.Text
         If File.Exists(strFileName) Then
             Dim intAns As Integer
 
@@ -253,7 +253,7 @@ Partial Public Class frmProfile
 
     End Function
     Private Function RemoveAllProfile()
-        Dim strPath As String = AppLocation() & "\Profiles\"
+        Dim strPath As String = AppLocation() & ProfilePath
         Dim arrProfile() As String
         Dim intPosition As Integer
 
@@ -267,7 +267,7 @@ Partial Public Class frmProfile
         End If
     End Function
     Private Function RemoveProfile(ByVal FileName As String)
-        Dim strPath As String = AppLocation() & "\Profiles\" & FileName
+        Dim strPath As String = AppLocation() & ProfilePath & FileName
         If File.Exists(strPath) Then
             File.Delete(strPath)
         End If
@@ -313,8 +313,8 @@ Partial Public Class frmProfile
             If MsgBox("Remove selected profile?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = vbYes Then
                 ' A listed file that has since been removed is skipped silently, and the list is
                 ' not refreshed in that case, so the entry stays until Refresh is used.
-                If File.Exists(AppLocation() & "\Profiles\" & lstProfile.SelectedItem) Then
-                    File.Delete(AppLocation() & "\Profiles\" & lstProfile.SelectedItem)
+                If File.Exists(AppLocation() & ProfilePath & lstProfile.SelectedItem) Then
+                    File.Delete(AppLocation() & ProfilePath & lstProfile.SelectedItem)
                     RefreshProfiles()
                 End If
             Else

@@ -50,7 +50,7 @@ Partial Public Class frmSendHistory
 
     Private Sub frmSendHistory_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Path must be set here before LoadHistory or SaveChanges uses it.
-        Path = AppLocation() + "\History.txt"
+        Path = AppLocation() + HistoryPath
         LoadHistory()
     End Sub
     Dim Path As String
