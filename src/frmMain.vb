@@ -37,7 +37,6 @@ Public Class frmMain
         SerialPort.Settings.Parity = CLng(Parity)
         SerialPort.RTSEnable = True
         SerialPort.DTREnable = True
-        Dim tmpHandshake As Handshake = ComHandshake
 
         Try
             If Not SerialPort.Open() Then Throw New System.IO.IOException("Port busy")
