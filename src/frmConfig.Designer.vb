@@ -19,8 +19,8 @@ Partial Class frmConfig
     Friend WithEvents cboBaudRate As System.Windows.Forms.ComboBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuCancel As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSave As System.Windows.Forms.MenuItem
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents opHNone As System.Windows.Forms.RadioButton
     Friend WithEvents opDTR As System.Windows.Forms.RadioButton
@@ -45,8 +45,8 @@ Partial Class frmConfig
         Me.cboBaudRate = New System.Windows.Forms.ComboBox
         Me.Label7 = New System.Windows.Forms.Label
         Me.MainMenu1 = New System.Windows.Forms.MainMenu
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
+        Me.mnuCancel = New System.Windows.Forms.MenuItem
+        Me.mnuSave = New System.Windows.Forms.MenuItem
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.opRTS = New System.Windows.Forms.RadioButton
         Me.opXON = New System.Windows.Forms.RadioButton
@@ -112,16 +112,16 @@ Partial Class frmConfig
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.Add(Me.MenuItem1)
-        Me.MainMenu1.MenuItems.Add(Me.MenuItem2)
+        Me.MainMenu1.MenuItems.Add(Me.mnuCancel)
+        Me.MainMenu1.MenuItems.Add(Me.mnuSave)
         '
-        'MenuItem1
+        'mnuCancel
         '
-        Me.MenuItem1.Text = "Cancel"
+        Me.mnuCancel.Text = "Cancel"
         '
-        'MenuItem2
+        'mnuSave
         '
-        Me.MenuItem2.Text = "Save"
+        Me.mnuSave.Text = "Save"
         '
         'Panel1
         '

@@ -8,14 +8,14 @@ Partial Public Class frmProfile
 
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
     Friend WithEvents mnuBack As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRemove As System.Windows.Forms.MenuItem
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents lstProfile As System.Windows.Forms.ListBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents txtProfileName As System.Windows.Forms.TextBox
     Friend WithEvents btnSaveLoad As System.Windows.Forms.Button
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRefresh As System.Windows.Forms.MenuItem
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -24,8 +24,8 @@ Partial Public Class frmProfile
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmProfile))
         Me.MainMenu1 = New System.Windows.Forms.MainMenu
         Me.mnuBack = New System.Windows.Forms.MenuItem
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
+        Me.mnuRemove = New System.Windows.Forms.MenuItem
+        Me.mnuRefresh = New System.Windows.Forms.MenuItem
         Me.PictureBox1 = New System.Windows.Forms.PictureBox
         Me.lstProfile = New System.Windows.Forms.ListBox
         Me.Label1 = New System.Windows.Forms.Label
@@ -36,20 +36,20 @@ Partial Public Class frmProfile
         'MainMenu1
         '
         Me.MainMenu1.MenuItems.Add(Me.mnuBack)
-        Me.MainMenu1.MenuItems.Add(Me.MenuItem1)
-        Me.MainMenu1.MenuItems.Add(Me.MenuItem2)
+        Me.MainMenu1.MenuItems.Add(Me.mnuRemove)
+        Me.MainMenu1.MenuItems.Add(Me.mnuRefresh)
         '
         'mnuBack
         '
         Me.mnuBack.Text = "Cancel"
         '
-        'MenuItem1
+        'mnuRemove
         '
-        Me.MenuItem1.Text = "Remove"
+        Me.mnuRemove.Text = "Remove"
         '
-        'MenuItem2
+        'mnuRefresh
         '
-        Me.MenuItem2.Text = "Refresh"
+        Me.mnuRefresh.Text = "Refresh"
         '
         'PictureBox1
         '

@@ -303,7 +303,7 @@ Partial Public Class frmProfile
         End If
     End Sub
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+    Private Sub mnuRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRemove.Click
         'remove 1 item from listbox.
         If lstProfile.Items.Count = 0 Then
             Exit Sub
@@ -337,7 +337,7 @@ Partial Public Class frmProfile
         End If
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
+    Private Sub mnuRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRefresh.Click
         RefreshProfiles()
     End Sub
 

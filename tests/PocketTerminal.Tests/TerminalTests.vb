@@ -206,7 +206,7 @@ Public Class TerminalTests
                 form.cboComPort.SelectedIndex = 1
                 form.cboBaudRate.Text = "9600"
                 form.cboParity.SelectedIndex = 2
-                form.MenuItem2.PerformClick()
+                form.mnuSave.PerformClick()
             End Sub)
         Assert.Equal(myPPCSerialPort(1).Port, modMain.Port)
         Assert.Equal("COM2/9600,8-E-1", Main.lblComDetails.Text)
@@ -295,7 +295,7 @@ Public Class TerminalTests
         Run(AddressOf Main.mnuLoadProfile.PerformClick,
             Sub(form As frmProfile)
                 form.lstProfile.SelectedItem = "Lab"
-                form.MenuItem1.PerformClick()
+                form.mnuRemove.PerformClick()
                 Assert.DoesNotContain("Lab", form.lstProfile.Items.Cast(Of String))
                 form.mnuBack.PerformClick()
             End Sub)
