@@ -8,7 +8,7 @@ Partial Class frmMain
 
     'Required by the Windows Form Designer
     Friend WithEvents txtDataIn As System.Windows.Forms.TextBox
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents tmrElapsed As System.Windows.Forms.Timer
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
     Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
@@ -71,7 +71,7 @@ Partial Class frmMain
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmMain))
         Me.txtDataIn = New System.Windows.Forms.TextBox
-        Me.Timer1 = New System.Windows.Forms.Timer
+        Me.tmrElapsed = New System.Windows.Forms.Timer
         Me.MainMenu1 = New System.Windows.Forms.MainMenu
         Me.MenuItem1 = New System.Windows.Forms.MenuItem
         Me.mnuAbout = New System.Windows.Forms.MenuItem
@@ -139,9 +139,9 @@ Partial Class frmMain
         Me.txtDataIn.Size = New System.Drawing.Size(234, 106)
         Me.txtDataIn.Text = ""
         '
-        'Timer1
+        'tmrElapsed
         '
-        Me.Timer1.Interval = 1000
+        Me.tmrElapsed.Interval = 1000
         '
         'MainMenu1
         '

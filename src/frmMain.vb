@@ -40,7 +40,7 @@ Public Class frmMain
 
         Try
             If Not SerialPort.Open() Then Throw New System.IO.IOException("Port busy")
-            Timer1.Enabled = True
+            tmrElapsed.Enabled = True
             ' Elapsed time and the read count restart each time the port is opened.
             TotalInput = 0
             nSec = 0 : nHour = 0 : nMin = 0
@@ -68,7 +68,7 @@ Public Class frmMain
     ''' port is closed.
     ''' </summary>
     Private Sub StopReading()
-        Timer1.Enabled = False
+        tmrElapsed.Enabled = False
         tmrReceive.Enabled = False
         tmrSend.Enabled = False
         SerialPort.Close()
@@ -80,10 +80,10 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Timer1 ticks every 1000 ms, so nSec counts seconds. The carries follow: 60 seconds make 1
+    ''' tmrElapsed ticks every 1000 ms, so nSec counts seconds. The carries follow: 60 seconds make 1
     ''' minute, and 60 minutes make 1 hour.
     ''' </summary>
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub tmrElapsed_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrElapsed.Tick
         nSec += 1
         If nSec = 60 Then
             nSec = 0
